@@ -30,6 +30,7 @@ Partial Class Form1
         Me.Label1 = New System.Windows.Forms.Label
         Me.s2 = New System.Windows.Forms.TextBox
         Me.Label2 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
         Me.s1 = New System.Windows.Forms.TextBox
         Me.MenuItem11 = New System.Windows.Forms.MenuItem
         Me.MenuItem5 = New System.Windows.Forms.MenuItem
@@ -47,6 +48,7 @@ Partial Class Form1
         Me.MenuItem19 = New System.Windows.Forms.MenuItem
         Me.MenuItem20 = New System.Windows.Forms.MenuItem
         Me.MenuItem1 = New System.Windows.Forms.MenuItem
+        Me.MenuItem21 = New System.Windows.Forms.MenuItem
         Me.MainMenu1 = New System.Windows.Forms.MainMenu(Me.components)
         Me.pro = New System.Windows.Forms.TextBox
         Me.ProNo = New System.Windows.Forms.NumericUpDown
@@ -87,15 +89,15 @@ Partial Class Form1
         '
         's3
         '
-        Me.s3.Location = New System.Drawing.Point(8, 240)
+        Me.s3.Location = New System.Drawing.Point(8, 284)
         Me.s3.Multiline = True
         Me.s3.Name = "s3"
-        Me.s3.Size = New System.Drawing.Size(656, 112)
+        Me.s3.Size = New System.Drawing.Size(656, 64)
         Me.s3.TabIndex = 22
         '
         'Label3
         '
-        Me.Label3.Location = New System.Drawing.Point(8, 224)
+        Me.Label3.Location = New System.Drawing.Point(8, 268)
         Me.Label3.Name = "Label3"
         Me.Label3.Size = New System.Drawing.Size(40, 16)
         Me.Label3.TabIndex = 13
@@ -117,26 +119,34 @@ Partial Class Form1
         '
         's2
         '
-        Me.s2.Location = New System.Drawing.Point(8, 128)
+        Me.s2.Location = New System.Drawing.Point(8, 200)
         Me.s2.Multiline = True
         Me.s2.Name = "s2"
-        Me.s2.Size = New System.Drawing.Size(656, 80)
+        Me.s2.Size = New System.Drawing.Size(656, 64)
         Me.s2.TabIndex = 21
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(8, 112)
+        Me.Label2.Location = New System.Drawing.Point(8, 184)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(40, 16)
         Me.Label2.TabIndex = 12
         Me.Label2.Text = "②"
         '
+        'Label4
+        '
+        Me.Label4.Location = New System.Drawing.Point(8, 100)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(40, 16)
+        Me.Label4.TabIndex = 14
+        Me.Label4.Text = "①"
+        '
         's1
         '
-        Me.s1.Location = New System.Drawing.Point(8, 16)
+        Me.s1.Location = New System.Drawing.Point(8, 116)
         Me.s1.Multiline = True
         Me.s1.Name = "s1"
-        Me.s1.Size = New System.Drawing.Size(656, 80)
+        Me.s1.Size = New System.Drawing.Size(656, 64)
         Me.s1.TabIndex = 20
         '
         'MenuItem11
@@ -214,7 +224,7 @@ Partial Class Form1
         'MenuItem19
         '
         Me.MenuItem19.Index = 8
-        Me.MenuItem19.Text = "-"
+        Me.MenuItem19.Text = "解答を貼り付け"
         '
         'MenuItem20
         '
@@ -227,16 +237,22 @@ Partial Class Form1
         Me.MenuItem1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem14, Me.MenuItem15, Me.MenuItem3, Me.MenuItem16, Me.MenuItem6, Me.MenuItem17, Me.MenuItem5, Me.MenuItem7, Me.MenuItem8, Me.MenuItem9, Me.MenuItem10, Me.MenuItem11, Me.MenuItem12, Me.MenuItem13, Me.MenuItem4, Me.MenuItem2})
         Me.MenuItem1.Text = "ファイル"
         '
+        'MenuItem21
+        '
+        Me.MenuItem21.Index = 1
+        Me.MenuItem21.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem18, Me.MenuItem19, Me.MenuItem20})
+        Me.MenuItem21.Text = "編集"
+        '
         'MainMenu1
         '
-        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1})
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.MenuItem21})
         '
         'pro
         '
         Me.pro.Location = New System.Drawing.Point(80, 32)
         Me.pro.Multiline = True
         Me.pro.Name = "pro"
-        Me.pro.Size = New System.Drawing.Size(584, 80)
+        Me.pro.Size = New System.Drawing.Size(584, 64)
         Me.pro.TabIndex = 19
         '
         'ProNo
@@ -310,7 +326,7 @@ Partial Class Form1
         '
         'Title
         '
-        Me.Title.Location = New System.Drawing.Point(352, 192)
+        Me.Title.Location = New System.Drawing.Point(352, 8)
         Me.Title.Name = "Title"
         Me.Title.Size = New System.Drawing.Size(312, 19)
         Me.Title.TabIndex = 49
@@ -332,6 +348,7 @@ Partial Class Form1
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.s2)
         Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.s1)
         Me.Controls.Add(Me.pro)
         Me.Controls.Add(Me.ProNo)
@@ -356,6 +373,7 @@ Partial Class Form1
     Friend WithEvents s2 As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents s1 As System.Windows.Forms.TextBox
     Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
@@ -373,6 +391,7 @@ Partial Class Form1
     Friend WithEvents MenuItem19 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem20 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem21 As System.Windows.Forms.MenuItem
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
     Friend WithEvents pro As System.Windows.Forms.TextBox
     Friend WithEvents ProNo As System.Windows.Forms.NumericUpDown
