@@ -352,29 +352,29 @@ jump:
             FileClose(Filenum)
             Exit Sub
         End Try
-        intPR = intTN
+        If intTN >= 0 Then intPR = intTN
         Title.Text = strTitle
         ProNo.Value = 1
         lblPrint()
         ' A path already in the history stays where it is. A new path goes to the front, the
         ' others move down one, and when all five are in use the path in slot 4 is dropped.
-        If ofd.FileName <> strPS(0) And ofd.FileName <> strPS(1) And ofd.FileName <> strPS(2) And ofd.FileName <> strPS(3) And ofd.FileName <> strPS(4) Then
+        If Openfile <> strPS(0) And Openfile <> strPS(1) And Openfile <> strPS(2) And Openfile <> strPS(3) And Openfile <> strPS(4) Then
             If strPS(0) = "" Then
-                strPS(0) = ofd.FileName
+                strPS(0) = Openfile
                 MenuItem7.Visible = True
                 MenuItem7.Text = "1 " & System.IO.Path.GetFileNameWithoutExtension(strPS(0))
                 MenuItem12.Visible = True
                 MenuItem13.Visible = True
             ElseIf strPS(1) = "" Then
                 strPS(1) = strPS(0)
-                strPS(0) = ofd.FileName
+                strPS(0) = Openfile
                 MenuItem7.Text = "1 " & System.IO.Path.GetFileNameWithoutExtension(strPS(0))
                 MenuItem8.Text = "2 " & System.IO.Path.GetFileNameWithoutExtension(strPS(1))
                 MenuItem8.Visible = True
             ElseIf strPS(2) = "" Then
                 strPS(2) = strPS(1)
                 strPS(1) = strPS(0)
-                strPS(0) = ofd.FileName
+                strPS(0) = Openfile
                 MenuItem7.Text = "1 " & System.IO.Path.GetFileNameWithoutExtension(strPS(0))
                 MenuItem8.Text = "2 " & System.IO.Path.GetFileNameWithoutExtension(strPS(1))
                 MenuItem9.Text = "3 " & System.IO.Path.GetFileNameWithoutExtension(strPS(2))
@@ -383,7 +383,7 @@ jump:
                 strPS(3) = strPS(2)
                 strPS(2) = strPS(1)
                 strPS(1) = strPS(0)
-                strPS(0) = ofd.FileName
+                strPS(0) = Openfile
                 MenuItem7.Text = "1 " & System.IO.Path.GetFileNameWithoutExtension(strPS(0))
                 MenuItem8.Text = "2 " & System.IO.Path.GetFileNameWithoutExtension(strPS(1))
                 MenuItem9.Text = "3 " & System.IO.Path.GetFileNameWithoutExtension(strPS(2))
@@ -394,7 +394,7 @@ jump:
                 strPS(3) = strPS(2)
                 strPS(2) = strPS(1)
                 strPS(1) = strPS(0)
-                strPS(0) = ofd.FileName
+                strPS(0) = Openfile
                 MenuItem7.Text = "1 " & System.IO.Path.GetFileNameWithoutExtension(strPS(0))
                 MenuItem8.Text = "2 " & System.IO.Path.GetFileNameWithoutExtension(strPS(1))
                 MenuItem9.Text = "3 " & System.IO.Path.GetFileNameWithoutExtension(strPS(2))
@@ -406,7 +406,7 @@ jump:
                 strPS(3) = strPS(2)
                 strPS(2) = strPS(1)
                 strPS(1) = strPS(0)
-                strPS(0) = ofd.FileName
+                strPS(0) = Openfile
                 MenuItem7.Text = "1 " & System.IO.Path.GetFileNameWithoutExtension(strPS(0))
                 MenuItem8.Text = "2 " & System.IO.Path.GetFileNameWithoutExtension(strPS(1))
                 MenuItem9.Text = "3 " & System.IO.Path.GetFileNameWithoutExtension(strPS(2))
