@@ -491,10 +491,10 @@ jump:
             strTitle = Title.Text
             Print(Filenum, strTitle & vbCrLf)
             For i = 0 To intPR
-                Q(i).strPro = Replace(Q(i).strPro, vbCrLf, "\\")
-                Q(i).strS1 = Replace(Q(i).strS1, vbCrLf, "\\")
-                Q(i).strS2 = Replace(Q(i).strS2, vbCrLf, "\\")
-                Q(i).strS3 = Replace(Q(i).strS3, vbCrLf, "\\")
+                Q(i).strPro = Replace(Replace(Q(i).strPro, vbCrLf, "\\"), vbLf, "\\")
+                Q(i).strS1 = Replace(Replace(Q(i).strS1, vbCrLf, "\\"), vbLf, "\\")
+                Q(i).strS2 = Replace(Replace(Q(i).strS2, vbCrLf, "\\"), vbLf, "\\")
+                Q(i).strS3 = Replace(Replace(Q(i).strS3, vbCrLf, "\\"), vbLf, "\\")
                 ' A question with an empty prompt is not written, so the file can hold fewer
                 ' questions than the editor.
                 If Q(i).strPro <> "" Then

@@ -177,11 +177,11 @@ Public Class Form1Tests
     Public Sub Save_WritesTheFormatAndListsTheFile()
         Dim f = Start()
         f.Title.Text = "T"
-        Fill(f, "P" & vbCrLf & "Q", "a", "b", "c", "3")
+        Fill(f, "P" & vbCrLf & "Q", "a" & vbLf & "b", "b", "c", "3")
         f.Addition.PerformClick()
         f.s1.Text = "no prompt"
         Save(f, "quiz.txt")
-        Assert.Equal({"ts", "T", "P\\Q", "a", "b", "c", "3"}, File.ReadAllLines(Path.Combine(dir, "quiz.txt")))
+        Assert.Equal({"ts", "T", "P\\Q", "a\\b", "b", "c", "3"}, File.ReadAllLines(Path.Combine(dir, "quiz.txt")))
         Assert.Equal("1 quiz", Recent(f))
     End Sub
 
