@@ -295,6 +295,7 @@ jump:
             Do While Not EOF(Filenum)
                 Readline = LineInput(Filenum)
                 intLine = intLine + 1
+                If intLine = 0 Then strTitle = Readline
             Loop
             FileClose(Filenum)
             ' After the "ts" line, intLine counts every remaining line except the title. Example:
@@ -305,6 +306,7 @@ jump:
             ' Q is replaced only when at least one full group of five lines follows the title.
             If intTN >= 0 Then
                 ReDim Q(intTN)
+                intPR = intTN
                 ProNo.Maximum = intTN + 1
                 ' The file is read a second time because the first pass only counted lines to size
                 ' Q.
@@ -344,15 +346,14 @@ jump:
                         Q(i).intAns = Readline
                     End If
                 Next
-                Me.Text = System.IO.Path.GetFileName(Openfile) & " - Test Star Editor"
                 FileClose(Filenum)
             End If
+            Me.Text = System.IO.Path.GetFileName(Openfile) & " - Test Star Editor"
         Catch
             MsgBox("ファイルが正しく開けませんでした。" & vbCrLf & "読み込みに関するエラーが発生しました。", MsgBoxStyle.Information)
             FileClose(Filenum)
             Exit Sub
         End Try
-        If intTN >= 0 Then intPR = intTN
         Title.Text = strTitle
         ProNo.Value = 1
         lblPrint()
@@ -607,8 +608,9 @@ jump:
     End Sub
 
     Public Sub SaveYN()
-        ' The prompt is skipped only when there is a single question and the title is empty.
-        If intPR = 0 And Title.Text = "" Then Exit Sub
+        ' The prompt is skipped only when there is a single question, its prompt is empty and the
+        ' title is empty, as FileSave would then write neither a title nor a question.
+        If intPR = 0 And Title.Text = "" And pro.Text = "" Then Exit Sub
         i = MsgBox("ファイルを保存しますか？", MsgBoxStyle.YesNo)
         If i = MsgBoxResult.Yes Then
             If Openfile <> "" Then

@@ -210,9 +210,12 @@ Public Class Form1Tests
         SaveSetting("Test Star", "e_history", "ps1", Quiz("broken", "ts", "T", "P", "a", "b", "c", "one"))
         Dim f = Start()
         f.Title.Text = "Mine"
+        f.Addition.PerformClick()
         Click(f, "1 other")
         Click(f, "2 broken")
         Assert.Equal(4, dialogs)
+        f.BnNext.PerformClick()
+        Assert.Equal(1, f.ProNo.Value)
         Assert.Equal("Mine", f.Title.Text)
     End Sub
 
@@ -221,6 +224,8 @@ Public Class Form1Tests
         SaveSetting("Test Star", "e_history", "ps0", Quiz("title", "ts", "T"))
         Dim f = Start()
         Click(f, "1 title")
+        Assert.Equal("T", f.Title.Text)
+        Assert.Equal("title.txt - Test Star Editor", f.Text)
         f.BnNext.PerformClick()
         f.Addition.PerformClick()
         Assert.Equal(2, f.ProNo.Value)
@@ -237,6 +242,9 @@ Public Class Form1Tests
         Assert.Equal("", f.Title.Text)
         Assert.Equal("||||1", Shown(f))
         Assert.Equal(1, f.ProNo.Maximum)
+        f.pro.Text = "Q"
+        Click(f, "新規作成")
+        Assert.Equal(2, dialogs)
     End Sub
 
     <Fact>
