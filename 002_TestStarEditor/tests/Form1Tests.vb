@@ -66,10 +66,10 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    Private Sub Click(f As Form1, text As String)
+    Private Sub Click(f As Form1, text As String, Optional reply As Action(Of Form) = Nothing)
         Dim item = (From top In f.Menu.MenuItems.Cast(Of MenuItem)() From m In top.MenuItems.Cast(Of MenuItem)()
                     Where m.Text = text AndAlso m.Visible Select m).Single()
-        Answer(AddressOf item.PerformClick)
+        Answer(AddressOf item.PerformClick, reply)
     End Sub
 
     ''' <summary>Saves as 上書き保存 does once its dialog has named the file.</summary>
@@ -285,12 +285,12 @@ Public Class Form1Tests
     Public Sub Version_ShowsTheNameAndVersion()
         Dim f = Start()
         Dim seen As String = Nothing
-        Answer(Sub() Click(f, "バージョン情報"),
-               Sub(d)
-                   Dim v = DirectCast(d, frmVer)
-                   seen = v.Label1.Text & "|" & v.Label2.Text
-                   v.OK.PerformClick()
-               End Sub)
+        Click(f, "バージョン情報",
+              Sub(d)
+                  Dim v = DirectCast(d, frmVer)
+                  seen = v.Label1.Text & "|" & v.Label2.Text
+                  v.OK.PerformClick()
+              End Sub)
         Assert.Equal("Test Star Editor|バージョン " & GetType(Form1).Assembly.GetName().Version.ToString(), seen)
     End Sub
 
