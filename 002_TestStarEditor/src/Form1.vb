@@ -60,8 +60,8 @@ Public Class Form1
     Private CopyAns As Integer
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
-        Dim vertentWN As New frmVer
-        vertentWN.ShowDialog()
+        Dim verDialog As New frmVer
+        verDialog.ShowDialog()
     End Sub
 
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
@@ -336,11 +336,11 @@ jump:
                     ' in the Catch below.
                     If Readline = "" Then
                         If Q(i).strS1 <> "" Then
-                            Q(i).intAns = "1"
+                            Q(i).intAns = 1
                         ElseIf Q(i).strS2 <> "" Then
-                            Q(i).intAns = "2"
+                            Q(i).intAns = 2
                         Else
-                            Q(i).intAns = "3"
+                            Q(i).intAns = 3
                         End If
                     Else
                         Q(i).intAns = Readline
@@ -503,7 +503,7 @@ jump:
                     Print(Filenum, Q(i).strS1 & vbCrLf)
                     Print(Filenum, Q(i).strS2 & vbCrLf)
                     Print(Filenum, Q(i).strS3 & vbCrLf)
-                    Print(Filenum, CStr(Q(i).intAns) & vbCrLf)
+                    Print(Filenum, Q(i).intAns & vbCrLf)
                 End If
             Next
             ' Same history rule as in FileLoad: only a path not yet listed is added at the front,
